@@ -263,4 +263,103 @@ Partial Public Class Form1
     End Sub
 
 
+    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ComboBox2.SelectedIndex = 0
+        ComboBox3.SelectedIndex = 0
+        Call RefConn()
+    End Sub
+
+    ''' <summary>
+    ''' Lists the saved connections of Config.ini as ConnMain.Ref lists them.
+    ''' </summary>
+    Public Sub RefConn()
+        ComboBox1.Items.Clear()
+        Dim sBuffer As New System.Text.StringBuilder(256)
+        Call IniEdit.GetPrivateProfileString("ConnConfig", "CountNum", "0", sBuffer, sBuffer.Capacity, AppPath & "Config.ini")
+        For i As Integer = 1 To Val(sBuffer.ToString)
+            Call IniEdit.GetPrivateProfileString("ConnConfig", "CN" & i, "无", sBuffer, sBuffer.Capacity, AppPath & "Config.ini")
+            ComboBox1.Items.Add(sBuffer.ToString)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Opens the chosen entry's connection string and lists its tables.
+    ''' </summary>
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        If ComboBox1.SelectedIndex < 0 Then
+            MessageBox.Show("请选择!")
+            Exit Sub
+        End If
+        Dim sBuffer As New System.Text.StringBuilder(1024)
+        Call IniEdit.GetPrivateProfileString("ConnConfig", "CStr" & ComboBox1.SelectedIndex + 1, "", sBuffer, sBuffer.Capacity, AppPath & "Config.ini")
+        Try
+            If Conn IsNot Nothing Then Conn.Close()
+            ListBox1.Items.Clear()
+            Conn = New OleDbConnection(sBuffer.ToString)
+            Conn.Open()
+            For Each r As DataRow In Conn.GetSchema("Tables", New String() {Nothing, Nothing, Nothing, "TABLE"}).Rows
+                ListBox1.Items.Add(r("TABLE_NAME"))
+            Next
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Fills Das with one row per column of the chosen table, in ORDINAL_POSITION order. 数据类型 is
+    ''' the OleDbType member's name, as the generators paste it after "OleDbType.".
+    ''' </summary>
+    Private Sub ListBox1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBox1.SelectedIndexChanged
+        If ListBox1.SelectedItems.Count <= 0 Then Exit Sub
+        Das = New DataSet
+        Dim t As DataTable = Das.Tables.Add(ListBox1.Text)
+        t.Columns.Add("选择", GetType(Boolean))
+        t.Columns.Add("名称", GetType(String))
+        t.Columns.Add("数据类型", GetType(String))
+        t.Columns.Add("长度", GetType(Integer))
+        t.Columns.Add("功能说明", GetType(String))
+        For Each r As DataRow In Conn.GetSchema("Columns", New String() {Nothing, Nothing, ListBox1.Text}).Select("", "ORDINAL_POSITION")
+            t.Rows.Add(False, r("COLUMN_NAME"), CType(CInt(r("DATA_TYPE")), OleDbType).ToString, Val(r("CHARACTER_MAXIMUM_LENGTH").ToString), r("DESCRIPTION").ToString)
+        Next
+        DataGridView1.DataSource = t
+    End Sub
+
+    ''' <summary>
+    ''' Writes the chosen generator's code for the chosen Edit into RichTextBox1.
+    ''' </summary>
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        If ListBox1.SelectedItems.Count <= 0 OrElse Das Is Nothing Then
+            MessageBox.Show("请选择!")
+            Exit Sub
+        End If
+        DataGridView1.EndEdit()
+        Me.BindingContext(Das.Tables(0)).EndCurrentEdit()
+        Dim Edit As Integer = Val(ComboBox3.Text)
+        Select Case ComboBox2.SelectedIndex
+            Case 0
+                VBWinNet_Code(Edit)
+            Case 1
+                VB_Code(Edit)
+            Case 2
+                ASP_Code(Edit)
+            Case 3
+                CsharpAspNet_Code(Edit)
+            Case 4
+                VBAspNet_Code(Edit)
+            Case 5
+                CsharpWinNet_Code(Edit)
+        End Select
+    End Sub
+
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+        Dim f As New ConnMain
+        f.ShowDialog(Me)
+        Call RefConn()
+    End Sub
+
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+        Dim f As New 打印报表
+        f.Show(Me)
+    End Sub
+
 End Class
