@@ -33,7 +33,7 @@ Partial Public Class Form1
                 For i = 0 To Das.Tables(0).Rows.Count - 1
                     If Das.Tables(0).Rows(i).Item("选择") = True Then
                         RichTextBox1.AppendText(Das.Tables(0).Rows(i).Item("名称"))
-                        If i < Das.Tables(0).Rows.Count - 1 Then
+                        If i < LastTicked(False) Then
                             RichTextBox1.AppendText(",")
                         End If
                     End If
@@ -42,7 +42,7 @@ Partial Public Class Form1
                 For i = 0 To Das.Tables(0).Rows.Count - 1
                     If Das.Tables(0).Rows(i).Item("选择") = True Then
                         RichTextBox1.AppendText("?")
-                        If i < Das.Tables(0).Rows.Count - 1 Then
+                        If i < LastTicked(False) Then
                             RichTextBox1.AppendText(",")
                         End If
                     End If
@@ -105,7 +105,7 @@ Partial Public Class Form1
                     ' instead.
                     If Das.Tables(0).Rows(i).Item("选择") = True And UCase(Das.Tables(0).Rows(i).Item("名称")) <> UCase("ID") Then
                         RichTextBox1.AppendText(Das.Tables(0).Rows(i).Item("名称") & "=?")
-                        If i < Das.Tables(0).Rows.Count - 1 Then
+                        If i < LastTicked(True) Then
                             RichTextBox1.AppendText(",")
                         End If
                     End If
@@ -229,4 +229,15 @@ Partial Public Class Form1
         End Select
 
     End Sub
+
+    ''' <summary>
+    ''' The index of the last ticked row of Das.Tables(0), or -1; with NoID, a row named ID is passed
+    ''' over. A comma follows each ticked column that comes before it.
+    ''' </summary>
+    Private Function LastTicked(ByVal NoID As Boolean) As Integer
+        LastTicked = -1
+        For i As Integer = 0 To Das.Tables(0).Rows.Count - 1
+            If Das.Tables(0).Rows(i).Item("选择") = True And Not (NoID And UCase(Das.Tables(0).Rows(i).Item("名称")) = UCase("ID")) Then LastTicked = i
+        Next
+    End Function
 End Class

@@ -233,7 +233,7 @@ Partial Public Class Form1
                 For i = 0 To Das.Tables(0).Rows.Count - 1
                     If Das.Tables(0).Rows(i).Item("选择") = True Then
                         RichTextBox1.AppendText(Das.Tables(0).Rows(i).Item("名称"))
-                        If i < Das.Tables(0).Rows.Count - 1 Then
+                        If i < LastTicked(False) Then
                             RichTextBox1.AppendText(",")
                         End If
                     End If
@@ -242,7 +242,7 @@ Partial Public Class Form1
                 For i = 0 To Das.Tables(0).Rows.Count - 1
                     If Das.Tables(0).Rows(i).Item("选择") = True Then
                         RichTextBox1.AppendText("?")
-                        If i < Das.Tables(0).Rows.Count - 1 Then
+                        If i < LastTicked(False) Then
                             RichTextBox1.AppendText(",")
                         End If
                     End If
@@ -294,7 +294,7 @@ Partial Public Class Form1
                     ' skips ID and binds it last for the WHERE clause.
                     If Das.Tables(0).Rows(i).Item("选择") = True And UCase(Das.Tables(0).Rows(i).Item("名称")) <> UCase("ID") Then
                         RichTextBox1.AppendText(Das.Tables(0).Rows(i).Item("名称") & "=?")
-                        If i < Das.Tables(0).Rows.Count - 1 Then
+                        If i < LastTicked(True) Then
                             RichTextBox1.AppendText(",")
                         End If
                     End If

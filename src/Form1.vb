@@ -127,7 +127,7 @@ Partial Public Class Form1
                 RichTextBox1.AppendText("       If DataGridView1.RowCount <= 0 Then MessageBox.Show(""请先增加记录"",""请新增"", MessageBoxButtons.OK, MessageBoxIcon.Information) : Exit Sub" & vbCrLf)
                 RichTextBox1.AppendText("        Dim i As Integer = DataGridView1.SelectedRows.Item(0).Index" & vbCrLf)
                 RichTextBox1.AppendText("        If MessageBox.Show(""请问你是否真的要删除["" & DataGridView1.Item(""名称"", i).Value & ""记录吗?"", ""请确认"", MessageBoxButtons.YesNo, MessageBoxIcon.Information, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.No Then Exit Sub" & vbCrLf)
-                RichTextBox1.AppendText("        Add操作记录(""删除"" & DataGridView1.Item(""名称"", i).Value & ""记录" & vbCrLf)
+                RichTextBox1.AppendText("        Add操作记录(""删除"" & DataGridView1.Item(""名称"", i).Value & ""记录"")" & vbCrLf)
                 RichTextBox1.AppendText("        adapter = Nothing" & vbCrLf)
                 RichTextBox1.AppendText("        adapter = New OleDbDataAdapter" & vbCrLf)
                 RichTextBox1.AppendText("        adapter.DeleteCommand = New OleDbCommand" & vbCrLf)
@@ -141,6 +141,7 @@ Partial Public Class Form1
                 RichTextBox1.AppendText("        If DataGridView1.RowCount > 1 Then DataGridView1.Rows(0).Selected = True" & vbCrLf)
                 RichTextBox1.AppendText("    Catch ex As ApplicationException" & vbCrLf)
                 RichTextBox1.AppendText("        MessageBox.Show(""请选择要删除的记录!"", Nothing, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)" & vbCrLf)
+                RichTextBox1.AppendText("    End Try" & vbCrLf)
                 RichTextBox1.AppendText("    GC.Collect()" & vbCrLf)
             Case Else
                 RichTextBox1.Clear()

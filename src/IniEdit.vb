@@ -8,7 +8,7 @@ Public Module IniEdit
     ''' <summary>
     ''' The program's folder with a trailing separator, so AppPath &amp; "Config.ini" sits beside the exe.
     ''' </summary>
-    Public AppPath As String = AppDomain.CurrentDomain.BaseDirectory
+    Public AppPath As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd(IO.Path.DirectorySeparatorChar) & IO.Path.DirectorySeparatorChar
 
     ''' <summary>
     ''' Sets key to value in section, replacing the key's value or adding the key, the section and
