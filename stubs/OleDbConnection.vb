@@ -35,8 +35,8 @@ Namespace Global.System.Data.OleDb
             If collectionName = "Tables" Then
                 t.Columns.Add("TABLE_NAME", GetType(String))
                 t.Columns.Add("TABLE_TYPE", GetType(String))
-                For Each r As DataRow In Query("SELECT name FROM sqlite_master WHERE type = 'table' AND name NOT LIKE 'sqlite!_%' ESCAPE '!' ORDER BY name", Nothing).Rows
-                    t.Rows.Add(r("name"), "TABLE")
+                For Each r As Object() In Query("SELECT name FROM sqlite_master WHERE type = 'table' AND name NOT LIKE 'sqlite!_%' ESCAPE '!' ORDER BY name", Nothing)
+                    t.Rows.Add(r(0), "TABLE")
                 Next
             ElseIf collectionName = "Columns" Then
                 t.Columns.Add("TABLE_NAME", GetType(String))
@@ -45,8 +45,8 @@ Namespace Global.System.Data.OleDb
                 t.Columns.Add("DATA_TYPE", GetType(Integer))
                 t.Columns.Add("CHARACTER_MAXIMUM_LENGTH", GetType(Integer))
                 t.Columns.Add("DESCRIPTION", GetType(String))
-                For Each r As DataRow In Query("SELECT cid, name, type FROM pragma_table_info(@table)", restrictionValues(2)).Rows
-                    Dim type As String = UCase(r("type").ToString)
+                For Each r As Object() In Query("SELECT cid, name, type FROM pragma_table_info(@table)", restrictionValues(2))
+                    Dim type As String = UCase(r(2).ToString)
                     Dim length As Object = DBNull.Value
                     Dim m As Text.RegularExpressions.Match = Text.RegularExpressions.Regex.Match(type, "\((\d+)")
                     Dim code As OleDbType = OleDbType.VarWChar
@@ -61,7 +61,7 @@ Namespace Global.System.Data.OleDb
                     ElseIf type.Contains("REAL") OrElse type.Contains("FLOA") OrElse type.Contains("DOUB") Then
                         code = OleDbType.Double
                     End If
-                    t.Rows.Add(restrictionValues(2), r("name"), r("cid") + 1, code, length, DBNull.Value)
+                    t.Rows.Add(restrictionValues(2), r(1), r(0) + 1, code, length, DBNull.Value)
                 Next
             Else
                 Throw New ArgumentException(collectionName)
@@ -69,13 +69,22 @@ Namespace Global.System.Data.OleDb
             Return t
         End Function
 
-        Private Function Query(ByVal sql As String, ByVal table As String) As DataTable
-            Dim t As New DataTable
+        ''' <summary>
+        ''' The rows that sql gives, with @table standing for table.
+        ''' </summary>
+        Private Function Query(ByVal sql As String, ByVal table As String) As List(Of Object())
+            Dim rows As New List(Of Object())
             Using cmd As New SqliteCommand(sql, sqlite)
                 cmd.Parameters.AddWithValue("@table", table)
-                t.Load(cmd.ExecuteReader())
+                Using reader As SqliteDataReader = cmd.ExecuteReader()
+                    Do While reader.Read()
+                        Dim values(reader.FieldCount - 1) As Object
+                        reader.GetValues(values)
+                        rows.Add(values)
+                    Loop
+                End Using
             End Using
-            Return t
+            Return rows
         End Function
     End Class
 
