@@ -256,7 +256,7 @@ Namespace Global.DataDynamics.ActiveReports.Export.Html
         Public Sub Export(ByVal document As Global.DataDynamics.ActiveReports.Document.Document, ByVal file As String)
             Dim html As New System.Text.StringBuilder("<html><head><meta charset=""utf-8""></head><body>" & vbLf)
             For Each p As Global.DataDynamics.ActiveReports.Document.Page In document.Pages
-                html.Append("<pre>" & String.Join(vbLf, p.Lines.Select(Function(l) Net.WebUtility.HtmlEncode(l))) & "</pre>" & vbLf)
+                html.Append("<pre>" & String.Join(vbLf, p.Lines.Select(Function(l) l.Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;"))) & "</pre>" & vbLf)
             Next
             IO.File.WriteAllText(file, html.ToString & "</body></html>" & vbLf, New System.Text.UTF8Encoding(False))
         End Sub
