@@ -43,18 +43,27 @@ Public Module Harness
 
     ''' <summary>
     ''' Runs act, answering each modal window it opens, in the order they come, with the next
-    ''' answer; a window beyond the answers is closed. Returns the windows seen.
+    ''' answer; a window beyond the answers is closed. A window is answered once it has stood for a
+    ''' tick, and again while it stays open after its answer has run. Returns the windows seen.
     ''' </summary>
     Public Function Answering(ByVal act As Action, ByVal ParamArray answers As Action(Of Form)()) As List(Of Form)
         Dim seen As New List(Of Form)
+        Dim ticks As New Dictionary(Of Form, Integer)
+        Dim running As New HashSet(Of Form)
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   If f.Modal AndAlso f.Visible AndAlso Not seen.Contains(f) Then
-                                       seen.Add(f)
-                                       Dim answer As Action(Of Form) = If(seen.Count <= answers.Length, answers(seen.Count - 1), Sub(g) g.Close())
-                                       f.BeginInvoke(Sub() answer(f))
-                                   End If
+                                   If Not f.Modal OrElse Not f.Visible OrElse running.Contains(f) Then Continue For
+                                   If Not seen.Contains(f) Then seen.Add(f)
+                                   ticks(f) = If(ticks.ContainsKey(f), ticks(f), 0) + 1
+                                   If ticks(f) Mod 20 <> 2 Then Continue For
+                                   Dim i As Integer = seen.IndexOf(f)
+                                   Dim answer As Action(Of Form) = If(i < answers.Length, answers(i), Sub(g) g.Close())
+                                   running.Add(f)
+                                   f.BeginInvoke(Sub()
+                                                     answer(f)
+                                                     running.Remove(f)
+                                                 End Sub)
                                Next
                            End Sub
         t.Start()
