@@ -32,7 +32,7 @@ Public Module IniEdit
             Loop
             lines.Insert(k, key & "=" & value)
         End If
-        IO.File.WriteAllLines(file, lines, System.Text.Encoding.Default)
+        IO.File.WriteAllBytes(file, System.Text.Encoding.Default.GetBytes(String.Join(Environment.NewLine, lines) & Environment.NewLine))
         Return True
     End Function
 

@@ -139,7 +139,7 @@ Public Class ConnMainTests
         WritePrivateProfileString("T", "k", "", file)
         WritePrivateProfileString("s", "KEY", "新值", file)
         WritePrivateProfileString("S", "other", "2", file)
-        Assert.Equal(Join({"[S]", "KEY=新值", "other=2", "[T]", "k=", ""}, Environment.NewLine), IO.File.ReadAllText(file))
+        Assert.Equal(System.Text.Encoding.Default.GetBytes(Join({"[S]", "KEY=新值", "other=2", "[T]", "k=", ""}, Environment.NewLine)), IO.File.ReadAllBytes(file))
         Assert.Equal(0, GetPrivateProfileString("T", "K", "无", buffer, 256, file))
         Assert.Equal("", buffer.ToString)
         Assert.Equal(1, GetPrivateProfileString("S", "key", "", buffer, 2, file))
