@@ -83,13 +83,15 @@ Public Module Harness
     End Function
 
     ''' <summary>
-    ''' Answers a file dialog with the file name.
+    ''' Answers a file dialog with the file name, as its OK would, but without the dialog's own
+    ''' checks of the folder it shows.
     ''' </summary>
     Public Function Pick(ByVal name As String) As Action(Of Form)
         Return Sub(f)
-                   Dim dialog As Object = Field(f, "owner")
-                   CType(Field(dialog, "fileNameComboBox"), ComboBox).Text = name
-                   CType(Field(dialog, "openSaveButton"), Button).PerformClick()
+                   Dim dialog As FileDialog = FieldOf(f, "owner").GetValue(f)
+                   dialog.FileName = name
+                   FieldOf(dialog, "disable_form_closed_event").SetValue(dialog, True)
+                   f.DialogResult = DialogResult.OK
                End Sub
     End Function
 
@@ -97,7 +99,7 @@ Public Module Harness
     ''' The text that a MessageBox showed.
     ''' </summary>
     Public Function Said(ByVal f As Form) As String
-        Return Field(f, "msgbox_text")
+        Return FieldOf(f, "msgbox_text").GetValue(f)
     End Function
 
     ''' <summary>
@@ -108,12 +110,12 @@ Public Module Harness
         GetType(Control).GetMethod("OnKeyUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(box, {New KeyEventArgs(Keys.End)})
     End Sub
 
-    Private Function Field(ByVal o As Object, ByVal name As String) As Object
+    Private Function FieldOf(ByVal o As Object, ByVal name As String) As FieldInfo
         Dim t As Type = o.GetType
         Do Until t.GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance) IsNot Nothing
             t = t.BaseType
         Loop
-        Return t.GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(o)
+        Return t.GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance)
     End Function
 
 End Module

@@ -34,10 +34,10 @@ Public Class ReportTests
             Assert.Single(Answering(Sub() f.保存SToolStripMenuItem.PerformClick(), Pick(saved)))
             Assert.Equal(TwoPages, File.ReadAllText(saved))
             File.WriteAllText(saved, "other")
-            Dim seen = Answering(Sub() f.保存SToolStripMenuItem.PerformClick(), Pick(saved), Reply(DialogResult.OK), Reply(DialogResult.No))
+            Dim seen = Answering(Sub() f.保存SToolStripMenuItem.PerformClick(), Pick(saved), Reply(DialogResult.No))
             Assert.Equal("Overwrite Existing File?", Said(seen.Last))
             Assert.Equal("other", File.ReadAllText(saved))
-            Answering(Sub() f.保存SToolStripMenuItem.PerformClick(), Pick(saved), Reply(DialogResult.OK), Reply(DialogResult.Yes))
+            Answering(Sub() f.保存SToolStripMenuItem.PerformClick(), Pick(saved), Reply(DialogResult.Yes))
             Assert.Equal(TwoPages, File.ReadAllText(saved))
         End Using
     End Sub
