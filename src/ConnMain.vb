@@ -48,9 +48,10 @@ Public Class ConnMain
             ' CountNum is written last, so Ref only counts the entry once its other keys exist.
             IniEdit.WritePrivateProfileString("ConnConfig", "CountNum", i, AppPath & "Config.ini")
             Call Ref()
+            MessageBox.Show("保存成功!")
         Catch ex As ApplicationException
+            MessageBox.Show(ex.Message)
         End Try
-        MessageBox.Show("保存成功!")
     End Sub
 
     ''' <summary>
@@ -71,9 +72,10 @@ Public Class ConnMain
             IniEdit.WritePrivateProfileString("ConnConfig", "CT" & i, ConnType(), AppPath & "Config.ini")
             IniEdit.WritePrivateProfileString("ConnConfig", "CStr" & i, TextBox4.Text, AppPath & "Config.ini")
             Call Ref()
+            MessageBox.Show("保存成功!")
         Catch ex As ApplicationException
+            MessageBox.Show(ex.Message)
         End Try
-        MessageBox.Show("保存成功!")
     End Sub
 
     ''' <summary>
@@ -200,7 +202,7 @@ Public Class ConnMain
         If ListBox1.SelectedItems.Count <= 0 Then Exit Sub
         Dim s1 As String
         Dim i As Integer = ListBox1.SelectedIndex + 1
-        Dim sBuffer As New System.Text.StringBuilder(256)
+        Dim sBuffer As New System.Text.StringBuilder(1024)
         ' A missing CT defaults to "1", so the entry loads as SQL Server.
         Call IniEdit.GetPrivateProfileString("ConnConfig", "CT" & i, "1", sBuffer, sBuffer.Capacity, AppPath & "Config.ini")
         Dim v As Integer = Val(sBuffer.ToString)
@@ -282,7 +284,7 @@ Public Class ConnMain
         End If
         Dim index As Integer = ListBox1.Items.Count
         IniEdit.WritePrivateProfileString("ConnConfig", "CountNum", ListBox1.Items.Count - 1, AppPath & "Config.ini")
-        Dim sBuffer As New System.Text.StringBuilder(256)
+        Dim sBuffer As New System.Text.StringBuilder(1024)
         For i As Integer = ListBox1.SelectedIndex To (ListBox1.Items.Count - 1)
             Call IniEdit.GetPrivateProfileString("ConnConfig", "CN" & i + 2, "", sBuffer, sBuffer.Capacity, AppPath & "Config.ini")
             IniEdit.WritePrivateProfileString("ConnConfig", "CN" & i + 1, sBuffer.ToString, AppPath & "Config.ini")

@@ -15,7 +15,7 @@ Partial Class Form1
                 Dim cmd As String = If(Edit = 1, "adapter.InsertCommand", "adapter.UpdateCommand")
                 Dim names As New List(Of String)
                 RichTextBox1.Clear()
-                RichTextBox1.AppendText(If(Edit = 1, "int i = 0;", "int i = DataGridView1.RowCount - 1;   //当前选行") & vbCrLf)
+                RichTextBox1.AppendText(If(Edit = 1, "int i = 0;", "int i = DataGridView1.SelectedRows[0].Index;   //当前选行") & vbCrLf)
                 RichTextBox1.AppendText("adapter = null;" & vbCrLf)
                 RichTextBox1.AppendText("adapter = new OleDbDataAdapter();" & vbCrLf)
                 RichTextBox1.AppendText(cmd & " = new OleDbCommand();" & vbCrLf)
@@ -26,6 +26,7 @@ Partial Class Form1
                         names.Add(r("名称"))
                     End If
                 Next
+                If Edit = 2 Then RichTextBox1.AppendText(cmd & ".Parameters.AddWithValue(""@id"", DataGridView1[""id"", i].Value);" & vbCrLf)
                 If Edit = 1 Then
                     vsql = "Insert Into " & Me.ListBox1.Text & "(" & Join(names.ToArray, ",") & ") VALUES (@" & Join(names.ToArray, ",@") & ")"
                 Else
@@ -67,6 +68,7 @@ Partial Class Form1
                 RichTextBox1.AppendText("    adapter.DeleteCommand.CommandText = ""DELETE from " & Me.ListBox1.Text & " where ID =@id"";" & vbCrLf)
                 RichTextBox1.AppendText("    adapter.DeleteCommand.Parameters.AddWithValue(""@id"", DataGridView1[""id"", i].Value);" & vbCrLf)
                 RichTextBox1.AppendText("    " & t & ".DefaultView.Delete(i);" & vbCrLf)
+                RichTextBox1.AppendText("    adapter.Update(das, """ & Me.ListBox1.Text & """);" & vbCrLf)
                 RichTextBox1.AppendText("    adapter = null;" & vbCrLf)
                 RichTextBox1.AppendText("    if (DataGridView1.RowCount > 1) DataGridView1.Rows[0].Selected = true;" & vbCrLf)
                 RichTextBox1.AppendText("}" & vbCrLf & "catch (ApplicationException)" & vbCrLf & "{" & vbCrLf)

@@ -100,7 +100,8 @@ Partial Public Class Form1
                 RichTextBox1.AppendText("SqlCommand.Connection = Conn()" & vbCrLf)
                 tmp = "UPDATE " & Me.ListBox1.Text & " SET "
                 For i = 0 To Das.Tables(0).Rows.Count - 1
-                    If Das.Tables(0).Rows(i).Item("选择") = True Then
+                    ' ID stays out of SET; the parameter loop below binds it only for the WHERE.
+                    If Das.Tables(0).Rows(i).Item("选择") = True And UCase(Das.Tables(0).Rows(i).Item("名称")) <> UCase("ID") Then
                         tmp = tmp & "" & Das.Tables(0).Rows(i).Item("名称") & "=?" & ","
                     End If
                 Next
@@ -282,7 +283,7 @@ Partial Public Class Form1
                 RichTextBox1.AppendText("SqlCommand.ExecuteNonQuery()" & vbCrLf)
                 RichTextBox1.AppendText("SqlCommand.Dispose" & vbCrLf)
                 ' Success goes through MessgBox with the list URL instead of Response.Redirect.
-                RichTextBox1.AppendText(" MessgBox(" & """" & "新增成功!" & """" & ", " & """" & "" & Me.ListBox1.Text & ".aspx?Classification=" & """" & " & GetRequest(" & """" & "Classification" & """" & ")" & "&" & """" & "&Classification=" & """" & " & GetRequest(" & """" & "Classification" & """" & ")" & "&" & """" & "&Menu=" & """" & " & GetRequest(" & """" & "Menu" & """" & ")" & "&" & """" & "&SubMenu=" & """" & " & GetRequest(" & """" & "SubMenu" & """" & ")" & "&" & """" & "&Page=" & """" & " & GetRequest(" & """" & "Page" & """" & ")" & ")" & vbCrLf)
+                RichTextBox1.AppendText(" MessgBox(" & """" & "新增成功!" & """" & ", " & """" & "" & Me.ListBox1.Text & ".aspx?Classification=" & """" & " & GetRequest(" & """" & "Classification" & """" & ")" & "&" & """" & "&SubClassification=" & """" & " & GetRequest(" & """" & "SubClassification" & """" & ")" & "&" & """" & "&Menu=" & """" & " & GetRequest(" & """" & "Menu" & """" & ")" & "&" & """" & "&SubMenu=" & """" & " & GetRequest(" & """" & "SubMenu" & """" & ")" & "&" & """" & "&Page=" & """" & " & GetRequest(" & """" & "Page" & """" & ")" & ")" & vbCrLf)
                 RichTextBox1.AppendText("" & vbCrLf)
             Case 6  'Save Update
                 RichTextBox1.Clear()
@@ -329,7 +330,7 @@ Partial Public Class Form1
                 RichTextBox1.AppendText("SqlCommand.Parameters.AddWithValue(" & """" & "@ID" & """" & ", GetRequest(" & """" & "ID" & """" & "))" & vbCrLf)
                 RichTextBox1.AppendText("SqlCommand.ExecuteNonQuery()" & vbCrLf)
                 RichTextBox1.AppendText("SqlCommand.Dispose" & vbCrLf)
-                RichTextBox1.AppendText(" MessgBox(" & """" & "保存成功" & """" & ", " & """" & "" & Me.ListBox1.Text & ".aspx?Classification=" & """" & " & GetRequest(" & """" & "Classification" & """" & ")" & "&" & """" & "&Classification=" & """" & " & GetRequest(" & """" & "Classification" & """" & ")" & "&" & """" & "&Menu=" & """" & " & GetRequest(" & """" & "Menu" & """" & ")" & "&" & """" & "&SubMenu=" & """" & " & GetRequest(" & """" & "SubMenu" & """" & ")" & "&" & """" & "&Page=" & """" & " & GetRequest(" & """" & "Page" & """" & ")" & ")" & vbCrLf)
+                RichTextBox1.AppendText(" MessgBox(" & """" & "保存成功" & """" & ", " & """" & "" & Me.ListBox1.Text & ".aspx?Classification=" & """" & " & GetRequest(" & """" & "Classification" & """" & ")" & "&" & """" & "&SubClassification=" & """" & " & GetRequest(" & """" & "SubClassification" & """" & ")" & "&" & """" & "&Menu=" & """" & " & GetRequest(" & """" & "Menu" & """" & ")" & "&" & """" & "&SubMenu=" & """" & " & GetRequest(" & """" & "SubMenu" & """" & ")" & "&" & """" & "&Page=" & """" & " & GetRequest(" & """" & "Page" & """" & ")" & ")" & vbCrLf)
                 RichTextBox1.AppendText("" & vbCrLf)
             ' Mirrors mode 3 but fills fields through .Text and does not switch the view
             ' afterwards.

@@ -76,18 +76,19 @@ Partial Public Class Form1
                 RichTextBox1.AppendText("MessageBox.Show(""新增成功!"", ""OK"", MessageBoxButtons.OK, MessageBoxIcon.Information)" & vbCrLf)
             Case 2
                 RichTextBox1.Clear()
-                RichTextBox1.AppendText("Dim i As Integer=DataGridView1.RowCount - 1   '当前选行" & vbCrLf)
+                RichTextBox1.AppendText("Dim i As Integer = DataGridView1.SelectedRows.Item(0).Index   '当前选行" & vbCrLf)
                 RichTextBox1.AppendText("adapter = Nothing " & vbCrLf)
                 RichTextBox1.AppendText("adapter = New OleDbDataAdapter " & vbCrLf)
                 RichTextBox1.AppendText("adapter.UpdateCommand = New OleDbCommand " & vbCrLf)
                 RichTextBox1.AppendText("adapter.UpdateCommand.Connection = Connection " & vbCrLf)
                 ' Parameters are emitted in the same row order as the SET list built below, as
-                ' positional OleDb binding requires.
+                ' positional OleDb binding requires, and the chosen row's id last, for the where.
                 For L As Integer = 0 To Das.Tables(0).Rows.Count - 1
                     If Das.Tables(0).Rows(L).Item("选择") = True Then
                         RichTextBox1.AppendText("adapter.UpdateCommand.Parameters.Add(""@" & Das.Tables(0).Rows(L).Item("名称") & """, OleDbType." & Das.Tables(0).Rows(L).Item("数据类型") & ", " & Das.Tables(0).Rows(L).Item("长度") & ", """ & Das.Tables(0).Rows(L).Item("名称") & """)     '" & Das.Tables(0).Rows(L).Item("功能说明") & "" & vbCrLf)
                     End If
                 Next
+                RichTextBox1.AppendText("adapter.UpdateCommand.Parameters.AddWithValue(""@id"", DataGridView1.Item(""id"", i).Value)" & vbCrLf)
                 vsql = "UPDATE " & Me.ListBox1.Text & " SET "
                 For L As Integer = 0 To Das.Tables(0).Rows.Count - 1
                     If Das.Tables(0).Rows(L).Item("选择") = True Then
@@ -137,6 +138,7 @@ Partial Public Class Form1
                 RichTextBox1.AppendText("        adapter.DeleteCommand.CommandText = ""DELETE from " & Me.ListBox1.Text & " where ID =@id""" & vbCrLf)
                 RichTextBox1.AppendText("        adapter.DeleteCommand.Parameters.AddWithValue(""@id"", DataGridView1.Item(""id"", i).Value)" & vbCrLf)
                 RichTextBox1.AppendText("        das.Tables(""" & Me.ListBox1.Text & """).DefaultView.Delete(i)" & vbCrLf)
+                RichTextBox1.AppendText("        adapter.Update(das,""" & Me.ListBox1.Text & """)" & vbCrLf)
                 RichTextBox1.AppendText("        adapter = Nothing" & vbCrLf)
                 RichTextBox1.AppendText("        If DataGridView1.RowCount > 1 Then DataGridView1.Rows(0).Selected = True" & vbCrLf)
                 RichTextBox1.AppendText("    Catch ex As ApplicationException" & vbCrLf)

@@ -72,6 +72,7 @@ Public Class 打印报表
     Private Sub 另存为RToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 另存为RToolStripMenuItem.Click
         Dim dia As New 报表另存为(Viewer1.Document)
         dia.ShowDialog(Me)
+        dia.Dispose()
     End Sub
 
     ''' <summary>

@@ -4,7 +4,9 @@
 Public Class ConnMainTests
 
     Private Const Sql1 As String = "Provider=SQLOLEDB;Data Source=srv;User ID=sa;Password=pw;Initial Catalog=db1;"
-    Private Const Ace2 As String = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=/x/y.accdb;Persist Security Info=True;Jet OLEDB:Database Password=pw2;user id=u2;"
+    Private Const Folder As String = "/srv/shared/archive/accounting/"
+    Private Const AcePath As String = Folder & Folder & Folder & Folder & Folder & Folder & "y.accdb"
+    Private Const Ace2 As String = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & AcePath & ";Persist Security Info=True;Jet OLEDB:Database Password=pw2;user id=u2;"
     Private Const Sspi3 As String = "Provider=SQLOLEDB;Data Source=srv2;Integrated Security=SSPI;Initial Catalog=db2;"
 
     Private Function Open(ByVal ParamArray ini As String()) As ConnMain
@@ -95,7 +97,7 @@ Public Class ConnMainTests
             f.ListBox1.SelectedIndex = 0
             Assert.Equal({True, "srv", "db1", "sa", "pw", False}, {f.RadioButton1.Checked, f.TextBox5.Text, f.TextBox1.Text, f.TextBox2.Text, f.TextBox3.Text, f.CheckBox1.Checked})
             f.ListBox1.SelectedIndex = 1
-            Assert.Equal({True, "tag", "/x/y.accdb", "u2", "pw2", False}, {f.RadioButton4.Checked, f.TextBox5.Text, f.TextBox1.Text, f.TextBox2.Text, f.TextBox3.Text, f.CheckBox1.Checked})
+            Assert.Equal({True, "tag", AcePath, "u2", "pw2", False}, {f.RadioButton4.Checked, f.TextBox5.Text, f.TextBox1.Text, f.TextBox2.Text, f.TextBox3.Text, f.CheckBox1.Checked})
             Assert.Equal(Ace2, f.TextBox4.Text)
             f.ListBox1.SelectedIndex = 2
             Assert.Equal({True, "srv2", "db2", "", "", True}, {f.RadioButton1.Checked, f.TextBox5.Text, f.TextBox1.Text, f.TextBox2.Text, f.TextBox3.Text, f.CheckBox1.Checked})

@@ -27,6 +27,7 @@ Public Class GeneratorTests
             Assert.Contains("""Insert Into News(Title,Body) VALUES (?,?)""", Form1Tests.Generate(f, 3, 1, "Title", "Body"))
             Assert.Contains("""Insert Into News(Title,Body) VALUES (?,?)""", Form1Tests.Generate(f, 4, 5, "Title", "Body"))
             Assert.Contains("""UPDATE News SET Title=?,Body=? where id=?""", Form1Tests.Generate(f, 3, 2, "ID", "Title", "Body"))
+            Assert.Contains("""UPDATE News SET Title=?,Body=? where id=?""", Form1Tests.Generate(f, 4, 2, "ID", "Title", "Body"))
             Assert.Contains("""UPDATE News SET Title=?,Body=? where id=?""", Form1Tests.Generate(f, 4, 6, "ID", "Title", "Body"))
             f.ListBox1.SelectedItem = "Notes"
             Assert.Contains("""UPDATE Notes SET Body=? where id=?""", Form1Tests.Generate(f, 3, 2, "Body", "ID"))
@@ -40,10 +41,21 @@ Public Class GeneratorTests
             Dim code As String = Form1Tests.Generate(f, 0, 4, "Title")
             Assert.Contains("Add操作记录(""删除"" & DataGridView1.Item(""名称"", i).Value & ""记录"")" & vbLf, code)
             Assert.Contains("MessageBoxIcon.Exclamation)" & vbLf & "    End Try" & vbLf & "    GC.Collect()", code)
+            Assert.Contains(".DefaultView.Delete(i)" & vbLf & "        adapter.Update(das,""News"")" & vbLf, code)
             code = Form1Tests.Generate(f, 5, 4, "Title")
             Assert.Contains("    Add操作记录(""删除"" + DataGridView1[""名称"", i].Value + ""记录"");", code)
             Assert.Contains("    adapter.DeleteCommand.CommandText = ""DELETE from News where ID =@id"";", code)
             Assert.Contains("catch (ApplicationException)", code)
+            Assert.Contains(".DefaultView.Delete(i);" & vbLf & "    adapter.Update(das, ""News"");" & vbLf, code)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WinFormUpdateBindsTheChosenRowsIdLast()
+        Using f = Form1Tests.Opened("News")
+            Dim code As String = Form1Tests.Generate(f, 0, 2, "Title", "Body")
+            Assert.StartsWith("Dim i As Integer = DataGridView1.SelectedRows.Item(0).Index   '当前选行", code)
+            Assert.Contains("""Body"")     '" & vbLf & "adapter.UpdateCommand.Parameters.AddWithValue(""@id"", DataGridView1.Item(""id"", i).Value)" & vbLf & "adapter.UpdateCommand.CommandText =""UPDATE News SET Title=@Title,Body=@Body where id=@id""", code)
         End Using
     End Sub
 
@@ -52,7 +64,9 @@ Public Class GeneratorTests
         Using f = Form1Tests.Opened("News")
             f.DataGridView1.Rows(1).Cells("功能说明").Value = "标题"
             Dim code As String = Form1Tests.Generate(f, 5, 2, "Title", "Body")
+            Assert.StartsWith("int i = DataGridView1.SelectedRows[0].Index;", code)
             Assert.Contains("adapter.UpdateCommand.Parameters.Add(""@Title"", OleDbType.VarWChar, 50, ""Title"");     //标题", code)
+            Assert.Contains("""Body"");     //" & vbLf & "adapter.UpdateCommand.Parameters.AddWithValue(""@id"", DataGridView1[""id"", i].Value);" & vbLf, code)
             Assert.Contains("adapter.UpdateCommand.CommandText = ""UPDATE News SET Title=@Title,Body=@Body where id=@id"";", code)
             Assert.Contains("das.Tables[""News""].DefaultView[i][""Body""] = Body.Text;", code)
             Assert.Contains("adapter.Update(das, ""News"");", code)
