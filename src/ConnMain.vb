@@ -282,7 +282,6 @@ Public Class ConnMain
             MessageBox.Show("请选择!")
             Exit Sub
         End If
-        Dim index As Integer = ListBox1.Items.Count
         IniEdit.WritePrivateProfileString("ConnConfig", "CountNum", ListBox1.Items.Count - 1, AppPath & "Config.ini")
         Dim sBuffer As New System.Text.StringBuilder(1024)
         For i As Integer = ListBox1.SelectedIndex To (ListBox1.Items.Count - 1)

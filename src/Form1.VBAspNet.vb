@@ -11,7 +11,7 @@ Partial Public Class Form1
     ''' </summary>
     Sub VBAspNet_Code(ByVal Edit As Integer)
         Dim tmp As String = ""
-        Dim i, j, k, l, m, n, p, x, y, z As Integer
+        Dim i, j, k As Integer
         ' Mode 0 leaves the box untouched, and any value outside 0 to 7 only clears it. Every
         ' other mode clears the box first, so output never mixes two snippets.
         Select Case Edit

@@ -156,7 +156,6 @@ Partial Public Class Form1
     ''' VBWinNet_Code.
     ''' </summary>
     Public Sub VB_Code(Edit As Integer)
-        Dim vsql As String = ""
         Select Case Edit
             Case 0
             Case 1
@@ -208,7 +207,6 @@ Partial Public Class Form1
     ''' the table fields. Edit 3 has no case here, so it falls to Case Else and clears the box.
     ''' </summary>
     Public Sub ASP_Code(Edit As Integer)
-        Dim vsql As String = ""
         Select Case Edit
             Case 0
             Case 1
